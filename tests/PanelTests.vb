@@ -19,6 +19,14 @@ Public Class PanelTests
         Return {p.lblStatCV, p.lblStatCC, p.lblStatOVP, p.lblStatOCP, p.lblStatUNR, p.lblStatCP}.Select(Function(l) l.ForeColor.ToArgb()).ToArray()
     End Function
 
+''' <summary>A panel on N1!C1, whose load is 10 ohms, switched on at 5 V.</summary>
+    Private Function OnAt5V() As frmPanel
+        Dim p As frmPanel = UseIt(1, 1)
+        SetValue(p.txtVoltageLevel, "5", p.cmdSetVoltageLevel)
+        p.chkOutputEnabled.Checked = True
+        Return p
+    End Function
+
     <Fact>
     Public Sub SettingsAreWrittenAndShownByANewPanel()
         Dim p As frmPanel = UseIt(1, 1)
@@ -66,9 +74,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub MeasurementShowsTheVoltageAndCurrentEachSecond()
-        Dim p As frmPanel = UseIt(1, 1)
-        SetValue(p.txtVoltageLevel, "5", p.cmdSetVoltageLevel)
-        p.chkOutputEnabled.Checked = True
+        Dim p As frmPanel = OnAt5V()
         p.chkTimerMeas.Checked = True
         Pump(1300)
         Assert.Equal(5.ToString("0.000") & "V", p.txtVoltmeter.Text)
@@ -94,9 +100,7 @@ Public Class PanelTests
 
     <Fact>
     Public Sub StatusLightsTheIndicatorsFromTheOutputState()
-        Dim p As frmPanel = UseIt(1, 1)
-        SetValue(p.txtVoltageLevel, "5", p.cmdSetVoltageLevel)
-        p.chkOutputEnabled.Checked = True
+        Dim p As frmPanel = OnAt5V()
         p.chkTimerStat.Checked = True
         Pump(1300)
         Assert.Equal({Green, Dark, Dark, Dark, Dark, Dark}, Lit(p))
@@ -112,10 +116,8 @@ Public Class PanelTests
 
     <Fact>
     Public Sub ResetOutputProtectionClearsATrip()
-        Dim p As frmPanel = UseIt(1, 1)
-        SetValue(p.txtVoltageLevel, "5", p.cmdSetVoltageLevel)
+        Dim p As frmPanel = OnAt5V()
         SetValue(p.txtOCP, 0.4.ToString(), p.cmdSetOCP)
-        p.chkOutputEnabled.Checked = True
         p.chkTimerStat.Checked = True
         Pump(1300)
         Assert.Equal(Red, p.lblStatOCP.ForeColor.ToArgb())
