@@ -132,7 +132,9 @@ Partial Public Class frmMain
         End While
 
         ' The panels are closed first because each holds an output taken from m_ki.
-        m_ki.Close()
+        If (m_ki.Initialized = True) Then
+            m_ki.Close()
+        End If
 
         cmdOpen.Enabled = True
         cmdUseIt.Enabled = False

@@ -172,10 +172,12 @@ Partial Public Class frmPanel
     Private Sub timerMeas_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerMeas.Tick
         With DirectCast(Me.MdiParent, frmMain)
             Dim ammeter, voltmeter As Double
+            Dim locked As Boolean
             If Not .m_ki.Initialized Then Exit Sub
 
             Try
                 .m_vi.LockRsrc(Ivi.Visa.Interop.AccessMode.EXCLUSIVE_LOCK, 2000, "")
+                locked = True
 
                 voltmeter = m_output.Measure(Kikusui4800MeasurementTypeEnum.Kikusui4800MeasurementTypeVoltage)
                 ammeter = m_output.Measure(Kikusui4800MeasurementTypeEnum.Kikusui4800MeasurementTypeCurrent)
@@ -196,7 +198,7 @@ Partial Public Class frmPanel
                 End If
 
             Finally
-                .m_vi.UnlockRsrc()
+                If locked Then .m_vi.UnlockRsrc()
             End Try
         End With
     End Sub
@@ -229,10 +231,12 @@ Partial Public Class frmPanel
     Private Sub timerStat_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerStat.Tick
         With DirectCast(Me.MdiParent, frmMain)
             Dim lblstat As Label
+            Dim locked As Boolean
             If Not .m_ki.Initialized Then Exit Sub
 
             Try
                 .m_vi.LockRsrc(Ivi.Visa.Interop.AccessMode.EXCLUSIVE_LOCK, 2000, "")
+                locked = True
 
                 ' Walks the state values from 0 to Cp, but only 0 through Unr and Cp itself have
                 ' labels. Any value between Unr and Cp sets ii to Cp - 1, so the Next step lands
@@ -263,7 +267,7 @@ Partial Public Class frmPanel
                 End If
 
             Finally
-                .m_vi.UnlockRsrc()
+                If locked Then .m_vi.UnlockRsrc()
             End Try
         End With
     End Sub

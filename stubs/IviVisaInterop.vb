@@ -17,20 +17,23 @@ Namespace Ivi.Visa.Interop
         Implements IVisaSession
 
         Friend m_open As Boolean = True
-        Private m_locked As Boolean
+        ' The one simulated instrument: its exclusive lock belongs to one open session at a time,
+        ' which may nest it, and another session's request for it times out.
+        Private Shared s_owner As VisaSession
+        Private m_locks As Integer
 
         Public Function LockRsrc(ByVal type As AccessMode, ByVal lockTimeout As Integer, ByVal requestedKey As String) As String Implements IVisaSession.LockRsrc
             If Not m_open Then Throw New COMException("Session is closed.", &HBFFF000E)
-            ' One caller on one thread: a lock that is already held can't be released while
-            ' waiting, so the request times out at once.
-            If m_locked Then Throw New COMException("Timeout expired before the lock was granted.", &HBFFF0015)
-            m_locked = True
+            If s_owner IsNot Nothing AndAlso s_owner IsNot Me AndAlso s_owner.m_open Then Throw New COMException("Timeout expired before the lock was granted.", &HBFFF0015)
+            s_owner = Me
+            m_locks += 1
             Return requestedKey
         End Function
 
         Public Sub UnlockRsrc() Implements IVisaSession.UnlockRsrc
-            If Not m_locked Then Throw New COMException("The session is not locked.", &HBFFF009C)
-            m_locked = False
+            If m_locks = 0 Then Throw New COMException("The session is not locked.", &HBFFF009C)
+            m_locks -= 1
+            If m_locks = 0 Then s_owner = Nothing
         End Sub
 
     End Class

@@ -99,7 +99,7 @@ Namespace Kikusui.Kikusui4800.Interop
                     Throw New COMException("Unknown option in the option string: '" & part.Trim() & "'.", ErrInvalidArg)
                 End If
             Next
-            Close()
+            If Initialized Then Close()
             m_session = New VisaSession
             If reset Then Me.Reset()
         End Sub
@@ -173,7 +173,7 @@ Namespace Kikusui.Kikusui4800.Interop
         End Sub
 
         Public Sub Close() Implements IKikusui4800.Close
-            If m_session Is Nothing Then Return
+            CheckOpen()
             m_session.m_open = False
             m_session = Nothing
         End Sub

@@ -105,6 +105,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CloseClosesEveryPanelAndTheSession()
+        m.cmdClose.PerformClick()
         UseIt(1, 1)
         m.cboNode.SelectedIndex = 2
         m.cmdUseIt.PerformClick()

@@ -87,15 +87,22 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub AMeasurementErrorUnticksTheBoxAndShowsOnce()
+    Public Sub ALockTimeoutUnticksTheTimerBoxAndShowsOnce()
         Dim p As frmPanel = UseIt(1, 1)
-        ' The session's lock is already held, so the tick's own lock request fails.
-        m.m_vi.LockRsrc(Ivi.Visa.Interop.AccessMode.EXCLUSIVE_LOCK, 2000, "")
-        Assert.Equal({"error 0xbfff0015"}, WhileModal(Sub()
-                                                          p.chkTimerMeas.Checked = True
-                                                          Pump(2500)
-                                                      End Sub))
-        Assert.False(p.chkTimerMeas.Checked)
+        ' Another client holds the instrument, so each tick's own lock request times out.
+        Dim other As New Ivi.Visa.Interop.VisaSession
+        other.LockRsrc(Ivi.Visa.Interop.AccessMode.EXCLUSIVE_LOCK, 2000, "")
+        Try
+            For Each box As CheckBox In {p.chkTimerMeas, p.chkTimerStat}
+                Assert.Equal({"error 0xbfff0015"}, WhileModal(Sub()
+                                                                  box.Checked = True
+                                                                  Pump(2500)
+                                                              End Sub))
+                Assert.False(box.Checked)
+            Next
+        Finally
+            other.UnlockRsrc()
+        End Try
     End Sub
 
     <Fact>
