@@ -209,8 +209,8 @@ Partial Public Class frmPanel
     ''' Maps each handled output state to its indicator label. Any other value asserts in debug
     ''' builds and returns Nothing, and the caller's ForeColor access then throws into its Catch.
     ''' </summary>
-    Private Function _helper_get_lblstat(ByVal ndx As Integer) As Label
-        Select Case ndx
+    Private Function GetStateLabel(ByVal state As Integer) As Label
+        Select Case state
             Case Kikusui4800OutputStateEnum.Kikusui4800OutputStateCv
                 Return lblStatCV
             Case Kikusui4800OutputStateEnum.Kikusui4800OutputStateCc
@@ -243,7 +243,7 @@ Partial Public Class frmPanel
                 ' straight on Cp. This relies on Cp being greater than Unr.
                 For ii As Integer = 0 To Kikusui4800OutputStateEnum.Kikusui4800OutputStateCp
                     If ii <= Kikusui4800OutputStateEnum.Kikusui4800OutputStateUnr Or ii = Kikusui4800OutputStateEnum.Kikusui4800OutputStateCp Then
-                        lblstat = _helper_get_lblstat(ii)
+                        lblstat = GetStateLabel(ii)
                         If m_output.QueryState(ii) Then
                             ' The label's Tag holds its lit colour as an ARGB hex string. Base-16
                             ' conversion wraps into a signed Int32, so "FFFF0000" becomes -65536,
