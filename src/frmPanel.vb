@@ -25,21 +25,21 @@ Partial Public Class frmPanel
         ' UnlockRsrc is still reached.
         On Error Resume Next
 
-        Dim ppre, pobe As Double
+        Dim min, max As Double
         ' MdiParent must be a frmMain, or DirectCast throws.
         With DirectCast(Me.MdiParent, frmMain)
             ' Takes the exclusive lock on the parent's VISA session for up to 2000 ms, so these
             ' reads run as one block without other use of the session in between.
             .m_vi.LockRsrc(Ivi.Visa.Interop.AccessMode.EXCLUSIVE_LOCK, 2000, "")
 
-            m_output.QueryVoltageLevelMinMax(ppre, pobe)
-            ttToolTip.SetToolTip(txtVoltageLevel, ppre.ToString("0.000") & " ~ " & pobe.ToString("0.000"))
+            m_output.QueryVoltageLevelMinMax(min, max)
+            ttToolTip.SetToolTip(txtVoltageLevel, min.ToString("0.000") & " ~ " & max.ToString("0.000"))
             ' The OVP hint spans 1.1 times the voltage range. For example, 0 ~ 35 V gives 0.000 ~
             ' 38.500.
-            ttToolTip.SetToolTip(txtOVP, (1.1 * ppre).ToString("0.000") & " ~ " & (1.1 * pobe).ToString("0.000"))
-            m_output.QueryCurrentLimitMinMax(ppre, pobe)
-            ttToolTip.SetToolTip(txtCurrentLimit, ppre.ToString("0.000") & " ~ " & pobe.ToString("0.000"))
-            ttToolTip.SetToolTip(txtOCP, (1.1 * ppre).ToString("0.000") & " ~ " & (1.1 * pobe).ToString("0.000"))
+            ttToolTip.SetToolTip(txtOVP, (1.1 * min).ToString("0.000") & " ~ " & (1.1 * max).ToString("0.000"))
+            m_output.QueryCurrentLimitMinMax(min, max)
+            ttToolTip.SetToolTip(txtCurrentLimit, min.ToString("0.000") & " ~ " & max.ToString("0.000"))
+            ttToolTip.SetToolTip(txtOCP, (1.1 * min).ToString("0.000") & " ~ " & (1.1 * max).ToString("0.000"))
 
             txtVoltageLevel.Text = m_output.VoltageLevel.ToString("0.000")
             txtCurrentLimit.Text = m_output.CurrentLimit.ToString("0.000")
