@@ -138,7 +138,7 @@ Partial Public Class frmPanel
     ''' </summary>
     Private Sub txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOCP.KeyPress, txtCurrentLimit.KeyPress, txtOVP.KeyPress, txtVoltageLevel.KeyPress
         If Char.IsNumber(e.KeyChar) Or e.KeyChar = m_cc.NumberFormat.PositiveSign Or _
-            e.KeyChar = m_cc.NumberFormat.NegativeSign Or e.KeyChar = m_cc.NumberFormat.NumberDecimalSeparator Or e.KeyChar = Chr(8) Then Exit Sub
+            e.KeyChar = m_cc.NumberFormat.NegativeSign Or e.KeyChar = m_cc.NumberFormat.NumberDecimalSeparator Or e.KeyChar = ControlChars.Back Then Exit Sub
         e.Handled = True
     End Sub
 

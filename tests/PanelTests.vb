@@ -140,7 +140,7 @@ Public Class PanelTests
         Dim nf As NumberFormatInfo = CultureInfo.CurrentCulture.NumberFormat
         Dim onKeyPress As MethodInfo = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each box As TextBox In {p.txtVoltageLevel, p.txtCurrentLimit, p.txtOVP, p.txtOCP}
-            For Each key As Char In "7" & nf.PositiveSign & nf.NegativeSign & nf.NumberDecimalSeparator & Chr(8) & "a %"
+            For Each key As Char In "7" & nf.PositiveSign & nf.NegativeSign & nf.NumberDecimalSeparator & ControlChars.Back & "a %"
                 Dim e As New KeyPressEventArgs(key)
                 onKeyPress.Invoke(box, {e})
                 Assert.Equal("a %".Contains(key), e.Handled)
