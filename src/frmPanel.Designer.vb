@@ -52,7 +52,7 @@ Partial Public Class frmPanel
     Friend WithEvents timerMeas As System.Windows.Forms.Timer
     Friend WithEvents timerStat As System.Windows.Forms.Timer
     Friend WithEvents ttToolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents MenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuWindow As System.Windows.Forms.MenuItem
     Friend WithEvents MainMenu As System.Windows.Forms.MainMenu
     '注意: 以下过程是 Windows 窗体设计器所必需的
     '可以使用 Windows 窗体设计器修改它。
@@ -90,7 +90,7 @@ Partial Public Class frmPanel
         Me.timerStat = New System.Windows.Forms.Timer(Me.components)
         Me.ttToolTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.MainMenu = New System.Windows.Forms.MainMenu()
-        Me.MenuItem = New System.Windows.Forms.MenuItem()
+        Me.mnuWindow = New System.Windows.Forms.MenuItem()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -386,14 +386,14 @@ Partial Public Class frmPanel
         '
         'MainMenu
         '
-        Me.MainMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem})
+        Me.MainMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuWindow})
         '
-        'MenuItem
+        'mnuWindow
         '
-        Me.MenuItem.Index = 0
-        Me.MenuItem.MdiList = True
-        Me.MenuItem.MergeOrder = 2
-        Me.MenuItem.Text = "&Window"
+        Me.mnuWindow.Index = 0
+        Me.mnuWindow.MdiList = True
+        Me.mnuWindow.MergeOrder = 2
+        Me.mnuWindow.Text = "&Window"
         '
         'frmPanel
         '
